@@ -223,6 +223,10 @@ Public Class CharMap
         Me.VBar.Maximum = CInt((CLng(Me._totalChars) + 15) \ 16 - 16)
     End Sub
 
+    Private Sub VBar_Scroll(ByVal sender As Object, ByVal e As ScrollEventArgs)
+        RaiseEvent ScrollValueChanged(e.NewValue)
+    End Sub
+
     Private Sub lblAddr_MouseEnter(ByVal sender As Object, ByVal e As EventArgs)
         Me.SelectedCharCode = -1
         RaiseEvent MouseCharMove()

@@ -202,7 +202,7 @@ Public Class frmExport
                 ' The first failed save stops the loop, and the files already written stay on
                 ' disk.
                 For Each c In lst
-                    c.Image.Save(dlg.SelectedPath & "\" & c.ID & ".bmp", System.Drawing.Imaging.ImageFormat.Bmp)
+                    c.Image.Save(IO.Path.Combine(dlg.SelectedPath, c.ID & ".bmp"), System.Drawing.Imaging.ImageFormat.Bmp)
                 Next
                 MsgBox("Bitmaps saved successfully!", MsgBoxStyle.Information, "Success")
             Catch ex As Exception
