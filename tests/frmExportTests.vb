@@ -11,8 +11,7 @@ Public Class frmExportTests
     Private ReadOnly answerer As clsModalAnswerer
     Private ReadOnly folder As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
     Private code As frmCode
-    Private onCode As Action(Of frmCode) = Sub(c)
-                                           End Sub
+    Private onCode As Action(Of frmCode)
 
     Public Sub New()
         answerer = New clsModalAnswerer(AddressOf Answer)
@@ -24,7 +23,7 @@ Public Class frmExportTests
     Private Sub Answer(ByVal f As Form)
         If TypeOf f Is frmCode Then
             code = DirectCast(f, frmCode)
-            onCode(code)
+            onCode?.Invoke(code)
             f.Close()
         ElseIf DialogOf(Of FolderBrowserDialog)(f) IsNot Nothing Then
             DialogOf(Of FolderBrowserDialog)(f).SelectedPath = folder
