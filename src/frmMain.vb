@@ -89,6 +89,7 @@ Public Class frmMain
 
         Me.Icon = My.Resources.cpFontCreator
 
+        System.Text.Encoding.RegisterProvider(System.Text.CodePagesEncodingProvider.Instance)
 
         'Windows
         lstCodePages.Add(New clsCodePage(1250, "(1250) Central Europe"))

@@ -72,13 +72,13 @@ Public Class frmMainTests
     <Fact>
     Public Sub Export_TakesAsciiCodePageAndTypedCharactersOnceInSlotsFrom32()
         main.chkExt.Checked = True
-        main.cmbCodePages.SelectedIndex = 1
+        main.cmbCodePages.SelectedIndex = 3
         main.txtChars.Text = "€中ä€" & vbCrLf & "ä"
         Dim frm As frmExport = Export()
 
         Dim expected As New List(Of Integer)(Enumerable.Range(32, 96))
         For b As Integer = 128 To 255
-            expected.Add(AscW(Encoding.GetEncoding(1251).GetString(New Byte() {CByte(b)})))
+            expected.Add(AscW(Encoding.GetEncoding(1253).GetString(New Byte() {CByte(b)})))
         Next
         expected.AddRange({&HE4, &H4E2D})
         Assert.Equal(expected, frm.lst.Select(Function(g) g.ID))
