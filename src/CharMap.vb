@@ -210,7 +210,7 @@ Public Class CharMap
                 If i >= 32 Then AddHandler Me.lblMap(i).MouseDown, AddressOf Me.lblMap_MouseDown
                 AddHandler Me.lblMap(i).MouseMove, AddressOf Me.lblMap_MouseMove
                 AddHandler Me.lblMap(i).MouseEnter, AddressOf Me.lblMap_MouseEnterLeave
-                AddHandler Me.lblMap(i).MouseEnter, AddressOf Me.lblMap_MouseEnterLeave
+                AddHandler Me.lblMap(i).MouseLeave, AddressOf Me.lblMap_MouseEnterLeave
                 AddHandler Me.lblMap(i).MouseDoubleClick, AddressOf Me.lblMap_MouseDoubleClick
             End With
         Next

@@ -43,10 +43,11 @@ Public Class frmCode
         If resFile.FileName.Length > 0 Then
             Try
                 ' This constructor overwrites an existing file and writes UTF-8 text.
-                Dim fs As New IO.StreamWriter(resFile.FileName)
-                fs.Write(dataText)
-                fs.Flush()
-                fs.Close()
+                Using fs As New IO.StreamWriter(resFile.FileName)
+                    fs.Write(dataText)
+                    fs.Flush()
+                    fs.Close()
+                End Using
                 MsgBox("File saved!", MsgBoxStyle.Information, "Success")
             Catch ex As Exception
                 MsgBox("Error saving file! Error description: " & ex.Message, MsgBoxStyle.Critical, "Error")

@@ -135,7 +135,8 @@ Public Class frmExport
                 totalBytes += c.TotalBytes
             Next
         ElseIf format = FontFormat.FT800_L1 Then
-            totalBytes = 8 + 4 * (totalChars)
+            ' The same header and table, then the 4 bytes of stride and height.
+            totalBytes = 8 + 4 * (totalChars) + 4
 
 
             For Each c In lst
@@ -185,10 +186,13 @@ Public Class frmExport
             f.txtP.Text = CreateCodeBitPack("mP", LastFont, format, lst, MinID, MaxID, totalBytes, MinX, MinY, MaxX, MaxY)
         End If
         f.ShowDialog(Me)
+        f.Dispose()
     End Sub
 
     Private Sub frmExport_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
-        CharMap1.Font = New Font(LastFont.FontFamily, 12)
+        If CharMap1.Font Is Nothing OrElse CharMap1.Font.FontFamily.Name <> LastFont.FontFamily.Name Then
+            CharMap1.Font = New Font(LastFont.FontFamily, 12)
+        End If
     End Sub
 
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click

@@ -27,7 +27,10 @@ Public Class frmMain
         Else
             fG.DrawString(txtFontPreview.Text, LastFont, Brushes.Black, pt, sf)
         End If
+        fG.Dispose()
+        Dim LastBitmap As Image = picFontPreview.Image
         picFontPreview.Image = CurrentBitmap
+        If LastBitmap IsNot Nothing Then LastBitmap.Dispose()
 
     End Sub
 

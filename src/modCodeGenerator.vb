@@ -23,7 +23,7 @@ Public Module modCodeGenerator
         Dim lines As List(Of Tuple(Of Byte(), String)) = TableLines(MinID, MaxID, height, lst)
         lines.Add(Tuple.Create(Concat(LE(stride, 2), LE(height, 2)), "stride, height"))
         AddGlyphLines(lines, lst)
-        Return WriteCode(lang, fnt, "FT800 (L1)", lst.Count, totalBytes + 4, height, lines)
+        Return WriteCode(lang, fnt, "FT800 (L1)", lst.Count, totalBytes, height, lines)
     End Function
 
     ''' <summary>

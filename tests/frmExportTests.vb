@@ -117,7 +117,7 @@ Public Class frmExportTests
         Dim frm As frmExport = Export(" Ag", main.rbFT800_L1)
         Dim b As Byte() = Generate(frm)
         Dim n As Integer = frm.lst.Count, stride As Integer = (frm.MaxX - frm.MinX + 1 + 7) \ 8
-        Assert.Equal(frm.totalBytes + 4, b.Length)
+        Assert.Equal(frm.totalBytes, b.Length)
         CheckTable(frm, b, 8 + 4 * n + 4)
         Assert.Equal({stride, frm.MaxY - frm.MinY + 1}, {U(b, 8 + 4 * n, 2), U(b, 10 + 4 * n, 2)})
         For Each g As clsGlyph In frm.lst
