@@ -10,7 +10,6 @@ Public Class CharMap
     Private lblAddr(0 To 31) As Label
     Private lblMap(0 To 255) As Label
     Private _codePage As Integer = 1250
-    Private _mouse_in As Integer = 0
     Private _fnt As Drawing.Font = Nothing
     Private _editable As Boolean = True
     Private _totalChars As UInteger = 256
@@ -92,10 +91,6 @@ Public Class CharMap
         End Get
         Set(ByVal value As Integer)
             _codePage = value
-            Try
-                _codePage = value
-            Catch ex As Exception
-            End Try
         End Set
     End Property
 
@@ -148,7 +143,6 @@ Public Class CharMap
     End Function
 
     Private Sub CharMap_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim ebytes As Byte()
         'Hornni a levy popisek
         For i As Integer = 0 To 15
             With Me.lblTemplateAddress
@@ -188,7 +182,6 @@ Public Class CharMap
         'Matice
         For i As Integer = 0 To 255
             With Me.lblTemplateMap
-                ebytes = System.Text.Encoding.Convert(System.Text.Encoding.GetEncoding(1251), System.Text.Encoding.UTF8, New Byte(0) {CByte(i)})
                 Me.lblMap(i) = New Label
                 Me.lblMap(i).Name = "M" + i.ToString
                 Me.lblMap(i).AutoSize = .AutoSize

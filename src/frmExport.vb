@@ -31,7 +31,6 @@ Public Class frmExport
         Dim firstID As Integer = VBarPosition * 16
         Dim index As Integer = 0
 
-        index = 0
         ' lst(0) is drawn at code 32, so the list index is the code minus 32; at code 48 the index
         ' is 16.
         If firstID > 32 Then index = firstID - 32 Else index = 0
@@ -57,7 +56,7 @@ Public Class frmExport
         Dim i As Integer
         Dim c As System.Drawing.Point()
         For i = 0 To lst.Count - 1
-            c = CType(lst(i), clsGlyph).Measure
+            c = lst(i).Measure
             ' The extents start at 255 and 0 so the first glyph sets them. CType to Byte throws
             ' OverflowException for coordinates outside 0 to 255.
             If c(0).X < MinX Then MinX = CType(c(0).X, Byte)
@@ -101,7 +100,7 @@ Public Class frmExport
                 Else
                     ' A glyph without pixels gets about a quarter of the cell width, but at least
                     ' 1. For example, MinX 2 and MaxX 13 give 12 \ 2 = 6, then 6 \ 2 = 3.
-                    c.Width = (CType(Me.MaxX - Me.MinX, Integer) + 1) \ 2 * 1
+                    c.Width = (CType(Me.MaxX - Me.MinX, Integer) + 1) \ 2
                     c.Width = c.Width \ 2
                     If c.Width = 0 Then c.Width = 1
                 End If
@@ -111,7 +110,7 @@ Public Class frmExport
                 If c.HasPixels Then
                     c.Width = CType(c.X2 - Me.MinX, Integer) + 1
                 Else
-                    c.Width = (CType(Me.MaxX - Me.MinX, Integer) + 1) \ 2 * 1
+                    c.Width = (CType(Me.MaxX - Me.MinX, Integer) + 1) \ 2
                     c.Width = c.Width \ 2
                     If c.Width = 0 Then c.Width = 1
                 End If

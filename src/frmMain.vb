@@ -9,7 +9,7 @@ Public Class frmMain
 
         Dim CurrentBitmap As Bitmap
         Dim fG As Graphics
-        Dim pt As New PointF
+        Dim pt As PointF
         Dim sf As New StringFormat
 
         CurrentBitmap = New Bitmap(picFontPreview.Width, picFontPreview.Height)
@@ -38,7 +38,6 @@ Public Class frmMain
 
         Dim dlg As New FontDialog
         Dim result As DialogResult = Nothing
-        Dim cI As Bitmap = Nothing
 
         If LastFont IsNot Nothing Then
             dlg.Font = LastFont
@@ -165,7 +164,7 @@ Public Class frmMain
             ' already in lst or lstChars are skipped. AscW gives UTF-16 code units, so a character
             ' outside the BMP arrives as two separate surrogate values.
             If d >= 32 And Not lst.Contains(d) And Not lstChars.Contains(d) Then
-                lstChars.Add(AscW(txtChars.Text.Chars(i)))
+                lstChars.Add(d)
             End If
 
         Next
@@ -188,7 +187,6 @@ Public Class frmMain
 
         ' Every glyph cell takes the font's line height.
         height = LastFont.Height
-        rescaledWidth = CInt(height * 1.5)
 
         sf.Alignment = StringAlignment.Near
         sf.LineAlignment = StringAlignment.Near
@@ -245,7 +243,6 @@ Public Class frmMain
         Next
 
         'Determine if we have any pixels
-        hasPixels = False
         ' The loop exits at the first glyph with pixels, so Measure runs only up to that glyph
         ' here.
         For Each g In lstGlyps
