@@ -33,9 +33,9 @@ Partial Class frmCode
         Me.txtP = New System.Windows.Forms.TextBox()
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.Button3 = New System.Windows.Forms.Button()
-        Me.Button2 = New System.Windows.Forms.Button()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.btnClose = New System.Windows.Forms.Button()
+        Me.btnSave = New System.Windows.Forms.Button()
+        Me.btnCopy = New System.Windows.Forms.Button()
         Me.TabControl1.SuspendLayout()
         Me.tabC.SuspendLayout()
         Me.tabB.SuspendLayout()
@@ -144,52 +144,52 @@ Partial Class frmCode
         '
         'Panel1
         '
-        Me.Panel1.Controls.Add(Me.Button3)
-        Me.Panel1.Controls.Add(Me.Button2)
-        Me.Panel1.Controls.Add(Me.Button1)
+        Me.Panel1.Controls.Add(Me.btnClose)
+        Me.Panel1.Controls.Add(Me.btnSave)
+        Me.Panel1.Controls.Add(Me.btnCopy)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.Panel1.Location = New System.Drawing.Point(0, 460)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(982, 47)
         Me.Panel1.TabIndex = 5
         '
-        'Button3
+        'btnClose
         '
-        Me.Button3.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Button3.Image = My.Resources.Resources.delete
-        Me.Button3.Location = New System.Drawing.Point(898, 6)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(79, 29)
-        Me.Button3.TabIndex = 4
-        Me.Button3.Text = " Close"
-        Me.Button3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Button3.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
-        Me.Button3.UseVisualStyleBackColor = True
+        Me.btnClose.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnClose.Image = My.Resources.Resources.delete
+        Me.btnClose.Location = New System.Drawing.Point(898, 6)
+        Me.btnClose.Name = "btnClose"
+        Me.btnClose.Size = New System.Drawing.Size(79, 29)
+        Me.btnClose.TabIndex = 4
+        Me.btnClose.Text = " Close"
+        Me.btnClose.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnClose.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.btnClose.UseVisualStyleBackColor = True
         '
-        'Button2
+        'btnSave
         '
-        Me.Button2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Button2.Image = My.Resources.Resources.floppy_disk
-        Me.Button2.Location = New System.Drawing.Point(813, 6)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(79, 29)
-        Me.Button2.TabIndex = 3
-        Me.Button2.Text = " Save"
-        Me.Button2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Button2.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.btnSave.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnSave.Image = My.Resources.Resources.floppy_disk
+        Me.btnSave.Location = New System.Drawing.Point(813, 6)
+        Me.btnSave.Name = "btnSave"
+        Me.btnSave.Size = New System.Drawing.Size(79, 29)
+        Me.btnSave.TabIndex = 3
+        Me.btnSave.Text = " Save"
+        Me.btnSave.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnSave.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.btnSave.UseVisualStyleBackColor = True
         '
-        'Button1
+        'btnCopy
         '
-        Me.Button1.Image = My.Resources.Resources.clipboard
-        Me.Button1.Location = New System.Drawing.Point(12, 6)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(128, 29)
-        Me.Button1.TabIndex = 2
-        Me.Button1.Text = " Copy To Clipboard"
-        Me.Button1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Button1.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btnCopy.Image = My.Resources.Resources.clipboard
+        Me.btnCopy.Location = New System.Drawing.Point(12, 6)
+        Me.btnCopy.Name = "btnCopy"
+        Me.btnCopy.Size = New System.Drawing.Size(128, 29)
+        Me.btnCopy.TabIndex = 2
+        Me.btnCopy.Text = " Copy To Clipboard"
+        Me.btnCopy.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnCopy.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.btnCopy.UseVisualStyleBackColor = True
         '
         'frmCode
         '
@@ -221,7 +221,7 @@ Partial Class frmCode
     Friend WithEvents txtP As System.Windows.Forms.TextBox
     Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents Button3 As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnCopy As System.Windows.Forms.Button
 End Class

@@ -4,7 +4,7 @@ Public Class frmCode
         Me.Icon = My.Resources.Resources.cpFontCreator
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
+    Private Sub btnCopy_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCopy.Click
         ' Only the text box on the selected tab is copied, since each language tab holds its own
         ' text box.
         If TabControl1.SelectedTab.Equals(tabC) Then
@@ -16,11 +16,11 @@ Public Class frmCode
         End If
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button3.Click
+    Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
+    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSave.Click
         Dim resFile As New SaveFileDialog
         Dim dataText As String = ""
         ' Filter and text both follow the selected tab, so the saved extension matches the

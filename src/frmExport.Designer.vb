@@ -23,7 +23,7 @@ Partial Class frmExport
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.CharMap1 = New UnicodeFontGenerator.CharMap()
-        Me.Button2 = New System.Windows.Forms.Button()
+        Me.btnSaveBitmaps = New System.Windows.Forms.Button()
         Me.btnGenerate = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
@@ -37,17 +37,17 @@ Partial Class frmExport
         Me.CharMap1.Size = New System.Drawing.Size(545, 504)
         Me.CharMap1.TabIndex = 0
         '
-        'Button2
+        'btnSaveBitmaps
         '
-        Me.Button2.Image = My.Resources.Resources.floppy_disk
-        Me.Button2.Location = New System.Drawing.Point(41, 512)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(121, 31)
-        Me.Button2.TabIndex = 4
-        Me.Button2.Text = "Save Bitmaps"
-        Me.Button2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Button2.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.btnSaveBitmaps.Image = My.Resources.Resources.floppy_disk
+        Me.btnSaveBitmaps.Location = New System.Drawing.Point(41, 512)
+        Me.btnSaveBitmaps.Name = "btnSaveBitmaps"
+        Me.btnSaveBitmaps.Size = New System.Drawing.Size(121, 31)
+        Me.btnSaveBitmaps.TabIndex = 4
+        Me.btnSaveBitmaps.Text = "Save Bitmaps"
+        Me.btnSaveBitmaps.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnSaveBitmaps.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.btnSaveBitmaps.UseVisualStyleBackColor = True
         '
         'btnGenerate
         '
@@ -66,7 +66,7 @@ Partial Class frmExport
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(550, 553)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.btnSaveBitmaps)
         Me.Controls.Add(Me.btnGenerate)
         Me.Controls.Add(Me.CharMap1)
         Me.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
@@ -78,6 +78,6 @@ Partial Class frmExport
 
     End Sub
     Friend WithEvents CharMap1 As CharMap
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents btnSaveBitmaps As System.Windows.Forms.Button
     Friend WithEvents btnGenerate As System.Windows.Forms.Button
 End Class

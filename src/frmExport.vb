@@ -194,7 +194,7 @@ Public Class frmExport
         End If
     End Sub
 
-    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
+    Private Sub btnSaveBitmaps_Click(sender As System.Object, e As System.EventArgs) Handles btnSaveBitmaps.Click
         Dim dlg As New FolderBrowserDialog
         Dim c As clsGlyph
         dlg.ShowNewFolderButton = True

@@ -42,9 +42,9 @@ Partial Class frmMain
         Me.rbBitPackNormal = New System.Windows.Forms.RadioButton()
         Me.rbMicrochip = New System.Windows.Forms.RadioButton()
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
-        Me.ToolStripStatusLabel1 = New System.Windows.Forms.ToolStripStatusLabel()
-        Me.ToolStripStatusLabel3 = New System.Windows.Forms.ToolStripStatusLabel()
-        Me.ToolStripStatusLabel2 = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.lblHelp = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.lblSeparator = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.lblAbout = New System.Windows.Forms.ToolStripStatusLabel()
         Me.GroupBox1.SuspendLayout()
         CType(Me.picFontPreview, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GroupBox2.SuspendLayout()
@@ -258,7 +258,7 @@ Partial Class frmMain
         '
         'StatusStrip1
         '
-        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel1, Me.ToolStripStatusLabel3, Me.ToolStripStatusLabel2})
+        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.lblHelp, Me.lblSeparator, Me.lblAbout})
         Me.StatusStrip1.Location = New System.Drawing.Point(0, 274)
         Me.StatusStrip1.Name = "StatusStrip1"
         Me.StatusStrip1.Size = New System.Drawing.Size(771, 22)
@@ -266,25 +266,25 @@ Partial Class frmMain
         Me.StatusStrip1.TabIndex = 22
         Me.StatusStrip1.Text = "StatusStrip1"
         '
-        'ToolStripStatusLabel1
+        'lblHelp
         '
-        Me.ToolStripStatusLabel1.IsLink = True
-        Me.ToolStripStatusLabel1.Name = "ToolStripStatusLabel1"
-        Me.ToolStripStatusLabel1.Size = New System.Drawing.Size(55, 17)
-        Me.ToolStripStatusLabel1.Text = "Help - F1"
+        Me.lblHelp.IsLink = True
+        Me.lblHelp.Name = "lblHelp"
+        Me.lblHelp.Size = New System.Drawing.Size(55, 17)
+        Me.lblHelp.Text = "Help - F1"
         '
-        'ToolStripStatusLabel3
+        'lblSeparator
         '
-        Me.ToolStripStatusLabel3.Name = "ToolStripStatusLabel3"
-        Me.ToolStripStatusLabel3.Size = New System.Drawing.Size(10, 17)
-        Me.ToolStripStatusLabel3.Text = "|"
+        Me.lblSeparator.Name = "lblSeparator"
+        Me.lblSeparator.Size = New System.Drawing.Size(10, 17)
+        Me.lblSeparator.Text = "|"
         '
-        'ToolStripStatusLabel2
+        'lblAbout
         '
-        Me.ToolStripStatusLabel2.IsLink = True
-        Me.ToolStripStatusLabel2.Name = "ToolStripStatusLabel2"
-        Me.ToolStripStatusLabel2.Size = New System.Drawing.Size(63, 17)
-        Me.ToolStripStatusLabel2.Text = "About - F2"
+        Me.lblAbout.IsLink = True
+        Me.lblAbout.Name = "lblAbout"
+        Me.lblAbout.Size = New System.Drawing.Size(63, 17)
+        Me.lblAbout.Text = "About - F2"
         '
         'frmMain
         '
@@ -339,7 +339,7 @@ Partial Class frmMain
     Friend WithEvents rbBitPackNormal As System.Windows.Forms.RadioButton
     Friend WithEvents rbMicrochip As System.Windows.Forms.RadioButton
     Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
-    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents ToolStripStatusLabel3 As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents ToolStripStatusLabel2 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblHelp As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblSeparator As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblAbout As System.Windows.Forms.ToolStripStatusLabel
 End Class

@@ -82,12 +82,12 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub Form1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub frmMain_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         ' The preview bitmap is rebuilt on every repaint of the form.
         PreviewFont()
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.Icon = My.Resources.cpFontCreator
 
@@ -176,7 +176,7 @@ Public Class frmMain
         Dim frm As New frmExport
         ' These are the export form's own collections, so anything added here goes straight into
         ' frm.
-        Dim lstGlyps As List(Of clsGlyph) = frm.lst
+        Dim lstGlyphs As List(Of clsGlyph) = frm.lst
         Dim dic As Dictionary(Of Integer, Integer) = frm.dic
         Dim g As clsGlyph = Nothing
         Dim hasPixels As Boolean = False
@@ -238,14 +238,14 @@ Public Class frmMain
 
             End If
 
-            lstGlyps.Add(g)
+            lstGlyphs.Add(g)
 
         Next
 
         'Determine if we have any pixels
         ' The loop exits at the first glyph with pixels, so Measure runs only up to that glyph
         ' here.
-        For Each g In lstGlyps
+        For Each g In lstGlyphs
             g.Measure()
             If g.HasPixels = True Then
                 hasPixels = True
@@ -318,11 +318,11 @@ Public Class frmMain
         Return x.CompareTo(y)
     End Function
 
-    Private Sub ToolStripStatusLabel1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripStatusLabel1.Click
+    Private Sub lblHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblHelp.Click
         Process.Start("http://www.libstock.com/projects/view/899/unicode-font-generator")
     End Sub
 
-    Private Sub ToolStripStatusLabel2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripStatusLabel2.Click
+    Private Sub lblAbout_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblAbout.Click
         frmAbout.ShowDialog(Me)
     End Sub
 End Class

@@ -191,7 +191,7 @@ Public Class frmExportTests
     <Fact>
     Public Sub SaveBitmaps_WritesEachGlyphIntoTheChosenFolder()
         Dim frm As frmExport = Export("AB", main.rbMicrochip)
-        frm.Button2.PerformClick()
+        frm.btnSaveBitmaps.PerformClick()
         Assert.Equal({"Bitmaps saved successfully!"}, answerer.Messages)
         Assert.Equal({"65.bmp", "66.bmp"}, IO.Directory.GetFiles(folder).Select(AddressOf IO.Path.GetFileName).OrderBy(Function(s) s))
         For Each g As clsGlyph In frm.lst
@@ -207,10 +207,10 @@ Public Class frmExportTests
         Dim copied As String = Nothing, shown As String = Nothing
         onCode = Sub(c)
                      c.TabControl1.SelectedTab = c.tabB
-                     c.Button1.PerformClick()
+                     c.btnCopy.PerformClick()
                      copied = Clipboard.GetText()
                      c.TabControl1.SelectedTab = c.tabP
-                     c.Button2.PerformClick()
+                     c.btnSave.PerformClick()
                      shown = c.txtP.Text
                  End Sub
         Generate(Export("A", main.rbBitPackAA2))

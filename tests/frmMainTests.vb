@@ -124,7 +124,7 @@ Public Class frmMainTests
         Raise(main, "OnKeyDown", New KeyEventArgs(Keys.F2))
         Assert.Equal("Unicode Font Generator Version 1.0", aboutShown)
         aboutShown = Nothing
-        main.ToolStripStatusLabel2.PerformClick()
+        main.lblAbout.PerformClick()
         Assert.Equal("Unicode Font Generator Version 1.0", aboutShown)
     End Sub
 
